@@ -203,18 +203,18 @@ Public Class Chart
                     ' Int(140.07) is 140.
                     MyPosY2 = (gvReport1(2, MyLoop) * 100) / MyScale
                     If MyPosY2 < 1 Then MyPosY2 = 1
-                    e.Graphics.DrawRectangle(MyPencil, (20 * MyLoop) + 5, 170 - Int(MyPosY2 * 161 / 100), 13, Int(MyPosY2 * 161 / 100))
+                    e.Graphics.DrawRectangle(MyPencil, (20 * MyLoop) + 5, 170 - CInt(Int(MyPosY2 * 161 / 100)), 13, CInt(Int(MyPosY2 * 161 / 100)))
                     ' The fill is inset one pixel inside the outline, so a one-pixel bar gets no
                     ' fill.
-                    e.Graphics.FillRectangle(MyBrushBlue, (20 * MyLoop) + 6, 170 - Int(MyPosY2 * 161 / 100) + 1, 12, Int(MyPosY2 * 161 / 100) - 1)
+                    e.Graphics.FillRectangle(MyBrushBlue, (20 * MyLoop) + 6, 170 - CInt(Int(MyPosY2 * 161 / 100)) + 1, 12, CInt(Int(MyPosY2 * 161 / 100)) - 1)
                 End If
             End If
             If MyShow1 Then
                 If gvReport1(1, MyLoop) <> 0 Then
                     MyPosY1 = (gvReport1(1, MyLoop) * 100) / MyScale
                     If MyPosY1 < 1 Then MyPosY1 = 1
-                    e.Graphics.DrawRectangle(MyPencil, (20 * MyLoop), 170 - Int(MyPosY1 * 161 / 100), 13, Int(MyPosY1 * 161 / 100))
-                    e.Graphics.FillRectangle(MyBrushRed, (20 * MyLoop) + 1, 170 - Int(MyPosY1 * 161 / 100) + 1, 12, Int(MyPosY1 * 161 / 100) - 1)
+                    e.Graphics.DrawRectangle(MyPencil, (20 * MyLoop), 170 - CInt(Int(MyPosY1 * 161 / 100)), 13, CInt(Int(MyPosY1 * 161 / 100)))
+                    e.Graphics.FillRectangle(MyBrushRed, (20 * MyLoop) + 1, 170 - CInt(Int(MyPosY1 * 161 / 100)) + 1, 12, CInt(Int(MyPosY1 * 161 / 100)) - 1)
                 End If
             End If
         Next
