@@ -119,9 +119,9 @@ Public Class Chart
                 ' Joins the origin to column 1 at x 30.
                 e.Graphics.DrawLine(MyPencil, MyZeroX, MyZeroY, MyZeroX + 9, 170 - MyPosY)
             End If
-            ' loop through values 1 - 9
+            ' loop through values 2 - 10
             ' join up first red value with second red value
-            For MyLoop = 2 To 9
+            For MyLoop = 2 To 10
                 ' get pos for first point
                 If gvReport1(1, MyLoop) <> 0 Then
                     ' MyPosY2 keeps the previous drawn height as the start of the segment. Column
@@ -142,9 +142,9 @@ Public Class Chart
                 If MyPosY3 < 1 Then MyPosY3 = 1
                 e.Graphics.DrawLine(MyPencil2, MyZeroX, MyZeroY, MyZeroX + 9, 170 - MyPosY3)
             End If
-            ' loop through values 1 - 9
+            ' loop through values 2 - 10
             ' join up first blue value with second blue value
-            For MyLoop = 2 To 9
+            For MyLoop = 2 To 10
                 If gvReport1(2, MyLoop) <> 0 Then
                     ' get pos for first point
                     MyPosY2 = MyPosY3
