@@ -129,8 +129,8 @@ Public Class Chart
                     MyPosY2 = MyPosY
                     MyPosY = (gvReport1(1, MyLoop) * 161) / MyScale
                     If MyPosY < 1 Then MyPosY = 1
-                    ' draw line to connect points
-                    e.Graphics.DrawLine(MyPencil, (20 * (MyLoop - 1)) + MyZeroX - 11, 170 - MyPosY2, (20 * MyLoop) + MyZeroX - 11, 170 - MyPosY)
+                    ' draw line to connect points; a missing previous column leaves a gap
+                    If gvReport1(1, MyLoop - 1) <> 0 Then e.Graphics.DrawLine(MyPencil, (20 * (MyLoop - 1)) + MyZeroX - 11, 170 - MyPosY2, (20 * MyLoop) + MyZeroX - 11, 170 - MyPosY)
                 End If
             Next
         End If
@@ -150,8 +150,8 @@ Public Class Chart
                     MyPosY2 = MyPosY3
                     MyPosY3 = (gvReport1(2, MyLoop) * 161) / MyScale
                     If MyPosY3 < 1 Then MyPosY3 = 1
-                    ' draw line to connect points
-                    e.Graphics.DrawLine(MyPencil2, (20 * (MyLoop - 1)) + MyZeroX - 11, 170 - MyPosY2, (20 * MyLoop) + MyZeroX - 11, 170 - MyPosY3)
+                    ' draw line to connect points; a missing previous column leaves a gap
+                    If gvReport1(2, MyLoop - 1) <> 0 Then e.Graphics.DrawLine(MyPencil2, (20 * (MyLoop - 1)) + MyZeroX - 11, 170 - MyPosY2, (20 * MyLoop) + MyZeroX - 11, 170 - MyPosY3)
                 End If
             Next
         End If

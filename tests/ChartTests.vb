@@ -53,6 +53,8 @@ Public Class ChartTests
         Assert.Equal(0, CountColour(Color.Blue))
         ' The zero in column 2 gets no dot at the baseline.
         Assert.False(IsColour(51, 169, Color.Black))
+        ' Nor is column 3 joined across it: no red between columns 2 and 3.
+        Assert.False(Enumerable.Range(0, 170).Any(Function(y) IsColour(60, y, Color.Red)))
         ' Column 10 is joined to column 9 like the others.
         Assert.True(IsColour(200, 65, Color.Red))
     End Sub
