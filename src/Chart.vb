@@ -55,6 +55,11 @@ Public Class Chart
             e.Graphics.DrawLine(MyPenWhite, 21, 90, 230, 90)
             e.Graphics.DrawLine(MyPenWhite, 21, 130, 230, 130)
         End If
+        MyBrushBlack.Dispose()
+        MyBrushBack.Dispose()
+        MyPenBlack.Dispose()
+        MyPenWhite.Dispose()
+        MyFont.Dispose()
     End Sub
     ''' <summary>
     ''' The axis label 100 stands for the GetMaxScale value. A series gets a swatch only when it is
@@ -85,6 +90,7 @@ Public Class Chart
         MyBrushRed.Dispose()
         MyBrushBlue.Dispose()
         MyPencil.Dispose()
+        MyFont.Dispose()
     End Sub
 
     ''' <summary>
