@@ -14,7 +14,7 @@ Public Class Chart
         Dim MyPenBlack As New System.Drawing.Pen(System.Drawing.Color.Black)
         Dim MyPenWhite As New System.Drawing.Pen(System.Drawing.Color.White)
         Dim MyLoop1 As Short
-        Dim MyY As Short
+        Dim MyLetter As Short
         ' This relies on implicit conversion. 100 is stored as "100", and the -= below converts to
         ' a number and back, giving labels 100, 75, 50, 25 and 0.
         Dim MyString As String = 100
@@ -35,15 +35,15 @@ Public Class Chart
             ' decrement value on left y scale
             MyString -= 25
         Next
-        ' MyY picks the letters A to J for the ten ticks at x 30 to 210. These are also the x
+        ' MyLetter picks the letters A to J for the ten ticks at x 30 to 210. These are also the x
         ' positions of the ten data columns.
-        MyY = 0
+        MyLetter = 0
         ' draw x axis scales
         For MyLoop1 = 30 To 210 Step 20
-            MyY += 1
+            MyLetter += 1
             e.Graphics.DrawLine(MyPenBlack, MyLoop1, 170, MyLoop1, 172)
             ' draw Letter on the bottom
-            e.Graphics.DrawString(Mid(MyMark, MyY, 1), MyFont, MyBrushBlack, MyLoop1 - 2, 174)
+            e.Graphics.DrawString(Mid(MyMark, MyLetter, 1), MyFont, MyBrushBlack, MyLoop1 - 2, 174)
         Next
         ' The fill starts at x 21 and ends at y 169, so it leaves the axis lines uncovered. The
         ' gridlines at 50, 90 and 130 line up with the 75, 50 and 25 ticks.
