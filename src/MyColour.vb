@@ -100,7 +100,6 @@ Public Class MyColour
     Public Shared Function CheckImage(ByRef MyImage As System.Windows.Forms.TextBox) As Boolean
         ' validates entries for image
         Dim MyAscii As Integer
-        Dim vTextLength As Integer
         Dim MyTest As Boolean
         Dim MyCounter As Integer
         Dim MyText As String
